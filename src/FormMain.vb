@@ -132,6 +132,9 @@ Public Class FormMain
     Private Sub tbCategory_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbCategory.TextChanged
         ' Assigning the same text again raises no further TextChanged, so this stops after one
         ' pass.
+        ' Both replacements keep the length, so the caret goes back where it was.
+        Dim caret As Integer = tbCategory.SelectionStart
         tbCategory.Text = tbCategory.Text.Replace("，", ",").Replace("-", "⇒")
+        tbCategory.SelectionStart = caret
     End Sub
 End Class
