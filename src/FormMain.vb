@@ -73,6 +73,10 @@ Public Class FormMain
             Return False
         End If
 
+        If IO.Path.GetExtension(tbDest.Text) <> ".eudic" Then
+            tbDest.Text &= ".eudic"
+        End If
+
         If IO.File.Exists(tbDest.Text) Then
             If MsgBox("目标文件已经存在，是否替换？", MsgBoxStyle.Question Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then
 
@@ -87,9 +91,6 @@ Public Class FormMain
 
         End If
 
-        If IO.Path.GetExtension(tbDest.Text) <> ".eudic" Then
-            tbDest.Text &= ".eudic"
-        End If
         Return True
     End Function
 
