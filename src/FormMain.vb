@@ -3,11 +3,11 @@ Public Class FormMain
     Private compress_detail As String
     Private xmlbase As String = "<?xml version=""1.0"" encoding=""UTF-8""?><EuDic><DicCategory><![CDATA[@diccat]]></DicCategory></EuDic>"
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAbout.Click
+    Private Sub btnAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAbout.Click
         MsgBox(My.Resources.About, MsgBoxStyle.Information)
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
+    Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
         tbInfo.Clear()
         If CheckSetting() = False Then
             Return
