@@ -22,7 +22,7 @@ Public Class FormMain
             .DICT_DESCREPTION = tbDicName.Text + "@" + tbDicIfo.Text
             ' The yyyyMMdd text parsed as a number, so the version rises with each day and two
             ' builds on one day share it.
-            .DICT_VERSION = CType(CInt(Now.ToString("yyyyMMdd")), UInteger)
+            .DICT_VERSION = CUInt(Now.ToString("yyyyMMdd"))
             ' The categories replace the @diccat placeholder inside the CDATA section.
             .XML_META = xmlbase.Replace("@diccat", tbCategory.Text.Trim.Replace("，", ","))
 
